@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Bars3HCalc
     Inherits System.Windows.Forms.Form
 

@@ -1,0 +1,3 @@
+Public Class Bars3HCal3
+    Inherits System.Windows.Forms.Form
+End Class
