@@ -94,6 +94,7 @@ Partial Class Bars3HDat2
         '
         'DataGrid1
         '
+        Me.DataGrid1.AllowUserToAddRows = False
         Me.DataGrid1.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.None
         DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle1.BackColor = System.Drawing.SystemColors.Control

@@ -49,7 +49,11 @@ Public Class Bars3HMain
         UFileDisp()
     End Sub
 
-    Private Sub Bars3HMain_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    ''' <summary>
+    ''' Under Mono the form is not activated again when a file dialog closes, so the list is also
+    ''' brought up to date when the ファイル menu opens.
+    ''' </summary>
+    Private Sub Bars3HMain_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated, FileMenu.DropDownOpening
         If KnewUFileA > 0 Then
             UFileDisp()
             KnewUFileA = 0
