@@ -167,12 +167,73 @@ Module Bars3HMod
         UFileA(1) = UFileA(0)
     End Sub
 
+    ''' <summary>
+    ''' Checks the member ends, material numbers and support nodes before the calculation: kh = 0
+    ''' when all are good, else -1 after a message naming the first fault.
+    ''' </summary>
     Public Sub DataCheck(ByVal Kmode As Integer, ByRef kh As Integer)
+        Dim I As Integer
+        kh = -1
+        For I = 1 To Nbar
+            If Ibar(I, 1) < 1 Or Ibar(I, 1) > Npoint Or Ibar(I, 2) < 1 Or Ibar(I, 2) > Npoint Or Ibar(I, 1) = Ibar(I, 2) Then
+                MsgBox("部材" + LTrim(Str(I)) + "の節点番号が正しくありません！", MsgBoxStyle.OkOnly, "データエラー")
+                Exit Sub
+            End If
+            If Mbar(I) < 1 Or Mbar(I) > Nmat Then
+                MsgBox("部材" + LTrim(Str(I)) + "の材料番号が正しくありません！", MsgBoxStyle.OkOnly, "データエラー")
+                Exit Sub
+            End If
+        Next I
+        For I = 1 To Nsup
+            If Isup(I, 1) < 1 Or Isup(I, 1) > Npoint Then
+                MsgBox("支点" + LTrim(Str(I)) + "の節点番号が正しくありません！", MsgBoxStyle.OkOnly, "データエラー")
+                Exit Sub
+            End If
+        Next I
         kh = 0
     End Sub
 
+    ''' <summary>
+    ''' Length Blen and direction cosines Vcos(member, local axis, global axis) of every member:
+    ''' local x from node i to node j, local y = global Z × x (global Y for a member parallel to
+    ''' Z), local z = x × y, then y and z turned by Angle about x. k = -1 after a message on a
+    ''' member of zero length.
+    ''' </summary>
     Public Sub VCosCalc(ByRef k As Integer)
+        Dim I, J As Integer
+        Dim X(3), Y(3), Z(3), Dl, Ca, Sa As Double
         k = 0
+        ReDim Blen(Nbar), Vcos(Nbar, 3, 3)
+        For I = 1 To Nbar
+            For J = 1 To 3
+                X(J) = CDbl(Coord(Ibar(I, 2), J)) - Coord(Ibar(I, 1), J)
+            Next J
+            Blen(I) = Math.Sqrt(X(1) * X(1) + X(2) * X(2) + X(3) * X(3))
+            If Blen(I) = 0 Then
+                MsgBox("部材" + LTrim(Str(I)) + "の長さが０です！", MsgBoxStyle.OkOnly, "部材長さエラー")
+                k = -1
+                Exit Sub
+            End If
+            For J = 1 To 3
+                X(J) = X(J) / Blen(I)
+            Next J
+            Dl = Math.Sqrt(X(1) * X(1) + X(2) * X(2))
+            If Dl < 0.000001 Then
+                Y(1) = 0 : Y(2) = 1 : Y(3) = 0
+            Else
+                Y(1) = -X(2) / Dl : Y(2) = X(1) / Dl : Y(3) = 0
+            End If
+            Z(1) = X(2) * Y(3) - X(3) * Y(2)
+            Z(2) = X(3) * Y(1) - X(1) * Y(3)
+            Z(3) = X(1) * Y(2) - X(2) * Y(1)
+            Ca = Math.Cos(Angle(I) * Math.PI / 180)
+            Sa = Math.Sin(Angle(I) * Math.PI / 180)
+            For J = 1 To 3
+                Vcos(I, 1, J) = X(J)
+                Vcos(I, 2, J) = Ca * Y(J) + Sa * Z(J)
+                Vcos(I, 3, J) = Ca * Z(J) - Sa * Y(J)
+            Next J
+        Next I
     End Sub
 
 End Module
