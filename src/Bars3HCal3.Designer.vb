@@ -34,7 +34,7 @@ Partial Class Bars3HCal3
         Me.TextBox1.ReadOnly = True
         Me.TextBox1.ScrollBars = System.Windows.Forms.ScrollBars.Both
         Me.TextBox1.Size = New System.Drawing.Size(624, 400)
-        Me.TextBox1.TabIndex = 0
+        Me.TextBox1.TabIndex = 1
         Me.TextBox1.WordWrap = False
         '
         'Button1
@@ -43,7 +43,7 @@ Partial Class Bars3HCal3
         Me.Button1.Location = New System.Drawing.Point(280, 420)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(80, 24)
-        Me.Button1.TabIndex = 1
+        Me.Button1.TabIndex = 0
         Me.Button1.Text = "閉じる"
         Me.Button1.UseVisualStyleBackColor = False
         '
