@@ -127,6 +127,19 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub QuitAsksWhileDataIsUnsaved()
+        KdataChange = 1
+        Using d As New Dialogs With {.Yes = False}
+            Dim m As New Bars3HMain
+            m.Show()
+            m.ExitMenu.PerformClick()
+            Assert.Equal({"終了"}, d.Captions.ToArray())
+            Assert.True(m.Visible)
+            KdataChange = 0
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub UnreadableFilesStopWithTheirMessage()
         ' A structure file that is missing keeps the data input screen open.
         Using d As New Dialogs
