@@ -441,6 +441,8 @@ Public Class Bars3HDat2
 
     Private Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button5.Click
         PasteTreat()
+        KdataChange = 1
+        Kchange = 1
     End Sub
 
     Private Sub Button6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button6.Click

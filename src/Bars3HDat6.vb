@@ -40,6 +40,7 @@ Public Class Bars3HDat6
             KfileOK = 0
             MsgBox("入力データファイルを読み込めません！", , "ファイルエラー")
             Me.Close()
+            Exit Sub
         End If
 
         '構造ファイル
@@ -54,11 +55,13 @@ Public Class Bars3HDat6
                 KfileOK = 0
                 MsgBox("Bars3D構造ファイルを読み込めません！", , "ファイルエラー")
                 Me.Close()
+                Exit Sub
             End If
         Else
             KfileOK = 0
             MsgBox("構造ファイルが見つかりません！", , "データエラー")
             Me.Close()
+            Exit Sub
         End If
 
         er = 0
@@ -111,6 +114,7 @@ Public Class Bars3HDat6
                     FileOpen(ii, Fm, OpenMode.Input)
                     FileClose(ii)
                 Catch
+                    KfileOK = 0
                     MsgBox("指定されたデータファイルが開けません！", , "オープンエラー")
                     Me.Close()
                 End Try
@@ -128,6 +132,7 @@ Public Class Bars3HDat6
             ' 入力データファイルの読込み
             If InOut = 0 Then
                 DfileIn()
+                If KfileOK = 0 Then Exit Sub
             Else
                 'データファイルの書込み
                 DfileOutU(Fm)
@@ -142,7 +147,7 @@ Public Class Bars3HDat6
             Fy = ""
             TmpFileOut()
         End If
-        ' The form always closes at the end of Load.
+        ' The form always closes at the end of Load; a failed DfileIn has closed it already.
         Me.Close()
     End Sub
 

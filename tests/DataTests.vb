@@ -72,6 +72,18 @@ Public Class DataTests
             Assert.Equal({0.0!, 50.0!, 60.0!, 70.0!}, Temp)
             Assert.Equal({"節点温度入力"}, d.Captions.ToArray())
         End Using
+
+        ' Coefficients pasted with 貼り付け into the untouched grid are stored too.
+        Using d As New Dialogs
+            Dim f1 As New Bars3HDat1
+            f1.Show()
+            f1.Button1.PerformClick()
+            Dim f2 As Bars3HDat2 = OpenForm(Of Bars3HDat2)()
+            Clipboard.SetText("1" & vbTab & "2E-05" & vbCrLf & "2" & vbTab & "3E-05" & vbCrLf)
+            f2.Button5.PerformClick()
+            f2.Button1.PerformClick()
+            Assert.Equal({0.0!, 2.0E-05!, 3.0E-05!}, Alpha)
+        End Using
     End Sub
 
     <Fact>
@@ -151,15 +163,26 @@ Public Class DataTests
             Assert.Null(OpenForm(Of Bars3HDat2)())
         End Using
 
-        ' A heat data file whose counts are not the structure's is refused.
+        ' A heat data file that is empty, names a structure file that is not there, or whose
+        ' counts are not the structure's stops at its first message.
         Dim fs As String = NewFile("Frame.dat", Frame)
-        Fm = NewFile("FrameH.dat", """t""" & vbCrLf & """" & fs & """" & vbCrLf & "1,3" & vbCrLf & "1E-05" & vbCrLf)
         InOut = 0
         KdataBackup = 0
-        Using d As New Dialogs
+        For Each text As String In {"", """t""" & vbCrLf & """" & fs & ".none""" & vbCrLf,
+                                    """t""" & vbCrLf & """" & fs & """" & vbCrLf & "1,3" & vbCrLf & "1E-05" & vbCrLf}
+            Fm = NewFile("FrameH.dat", text)
+            Using d As New Dialogs
+                Dim f6 As New Bars3HDat6
+                f6.Show()
+                Assert.Equal({"Open", "ファイルエラー"}, d.Captions.ToArray())
+            End Using
+        Next
+
+        ' One that cannot be opened stops before it is read.
+        Using lock As New FileStream(Fm, FileMode.Open, FileAccess.Read, FileShare.None), d As New Dialogs
             Dim f6 As New Bars3HDat6
             f6.Show()
-            Assert.Equal({"Open", "ファイルエラー"}, d.Captions.ToArray())
+            Assert.Equal({"Open", "オープンエラー"}, d.Captions.ToArray())
         End Using
     End Sub
 
