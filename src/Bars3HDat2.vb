@@ -48,12 +48,11 @@ Public Class Bars3HDat2
         DataGrid1.FirstDisplayedScrollingColumnIndex = Jnum
     End Sub
     Sub AlpStore()
-        Dim K, IP As Integer
+        Dim K As Integer
 
         For K = 1 To Nmat
-            IP = K - 1
             ' Val gives 0 for text that does not start with a number.
-            Alpha(K) = Val(Dtx.Rows.Item(IP).Item(1))
+            Alpha(K) = Val(Dtx.Rows.Item(K - 1).Item(1))
         Next
 
     End Sub
@@ -124,16 +123,16 @@ Public Class Bars3HDat2
     Sub PasteTreat()
 
         '貼り付けデータの解析
-        Dim ScolSp() As Char = {Chr(&H9), ","}
+        Dim ScolSp() As Char = {vbTab, ","}
         Dim ScolData() As String
 
-        Dim Srow() As Char = {Chr(&HD)}
+        Dim Srow() As Char = {vbCr}
 
         Dim SrowData() As String
         Dim SrowNum As Integer
 
         '貼り付けポイントとデータ数の取得
-        'ClipboardからのデータはTAB区切りでChr(&H9) = vbTab
+        'ClipboardからのデータはTAB区切り
         Dim CbText, CbText1 As String
 
         If Clipboard.GetDataObject().GetDataPresent(DataFormats.Text) = False Then    'データ無し終了
@@ -351,8 +350,8 @@ Public Class Bars3HDat2
             Case 2
                 TempDisp()
             Case Else
-                Dim Form3 As Bars3HDat1 = New Bars3HDat1()
-                Form3.Show()
+                Dim ShowBars3HDat1 As New Bars3HDat1
+                ShowBars3HDat1.Show()
                 Close()
         End Select
 
@@ -364,8 +363,8 @@ Public Class Bars3HDat2
     ''' written back.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim Form3 As Bars3HDat1 = New Bars3HDat1()
-        Form3.Show()
+        Dim ShowBars3HDat1 As New Bars3HDat1
+        ShowBars3HDat1.Show()
         Close()
 
     End Sub
@@ -420,7 +419,7 @@ Public Class Bars3HDat2
     Private Sub DataGrid1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGrid1.KeyDown
 
         '入力データ修正
-        If (CType(e.Modifiers, Keys) And Keys.Control) = Keys.Control Then
+        If (e.Modifiers And Keys.Control) = Keys.Control Then
             If (e.KeyCode = Keys.V) Then                'ctrl + V クリップボード貼り付け
                 PasteTreat()
             End If
