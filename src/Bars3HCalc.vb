@@ -37,7 +37,7 @@ Public Class Bars3HCalc
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
-        Dim Ftmp As String = ""
+        Dim Titles As String = ""
         Dim i As Integer, j As Integer
         Fm = TextBox1.Text
         Fy = TextBox2.Text
@@ -63,7 +63,7 @@ Public Class Bars3HCalc
         If System.IO.File.Exists(Fstruct) = True Then
             k = 0
             Try
-                Call Bars3DFileU(Fstruct, Ftmp)
+                Call Bars3DFileU(Fstruct, Titles)
             Catch ex As Exception
                 k = -1
             End Try
@@ -142,7 +142,6 @@ Public Class Bars3HCalc
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
 
-        Dim ftyp As String
         Dim s0 As String
         s0 = ""
         ' The default output name is rebuilt from the input file each time, replacing an earlier
@@ -152,8 +151,7 @@ Public Class Bars3HCalc
             Fy = s0 + ".rep"
         End If
         KfileOK = 0
-        ftyp = "すべてのファイル(*.*)|*.*|計算結果ファイル(*."
-        SaveFileDialog1.Filter = ftyp + "rep)|*.rep"
+        SaveFileDialog1.Filter = "すべてのファイル(*.*)|*.*|計算結果ファイル(*.rep)|*.rep"
         SaveFileDialog1.FilterIndex = 2
         SaveFileDialog1.FileName = Fy
         SaveFileDialog1.CreatePrompt = True
