@@ -15,7 +15,7 @@ Public Class Bars3HDat6
 
     Private Sub DfileIn()
         Dim Fa As String = ""
-        Dim F3 As String = ""
+        Dim Titles As String = ""
         If KdataBackup > 0 Then
             FileName(Fm, Fa)
             Fa = Fa + ".bak"
@@ -47,7 +47,7 @@ Public Class Bars3HDat6
         If Fstruct <> "" Then
             Dim er3 As Integer = 0
             Try
-                Bars3DFileU(Fstruct, F3)
+                Bars3DFileU(Fstruct, Titles)
             Catch ex As System.Exception
                 er3 = -1
             End Try
